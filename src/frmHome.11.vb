@@ -156,11 +156,11 @@ Partial Public Class frmHome
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub txtUser_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtUser_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtLogin.TextChanged
         sisUserID = sender.text
     End Sub
 
-    Private Sub txtPasswd_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtPasswd_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtLoginPwd.TextChanged
         sisPassword = sender.text
     End Sub
 
@@ -193,7 +193,6 @@ Err_Handler:
         InitializeMyLinkLabel()
 
         cmbServer.Text = GetSetting("ObdaTor", "Settings", "Server", "")
-        txtLogin.Text = GetSetting("ObdaTor", "Settings", "Login", "")
 
         ' The saved authentication and output choices are restored only when a real server name
         ' was stored, not the placeholder.
@@ -205,6 +204,8 @@ Err_Handler:
             rbStatement.Checked = GetSetting("ObdaTor", "Settings", "Statement", "False")
             rbStoredProc.Checked = GetSetting("ObdaTor", "Settings", "Procedure", "False")
         End If
+        ' The login comes back after the authentication choice, whose handlers empty the box.
+        txtLogin.Text = GetSetting("ObdaTor", "Settings", "Login", "")
 
         If cmbServer.Text = String.Empty Then
             cmbServer.Text = "[Server Name]"
