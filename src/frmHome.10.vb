@@ -80,10 +80,10 @@ nxt:            Next y
                 Next k
             Next j
 
-            ' Drops the comma after the last parameter. Two characters are cut here but three in
-            ' str15, because the text box holds a line end as one character while str15 keeps the
-            ' CR and LF.
-            RTSQL.Text = Mid(RTSQL.Text, 1, Len(RTSQL.Text) - 2)
+            ' Drops the comma after the last parameter and the line end after it: the text box is
+            ' cut at that comma, however it counts a line end, and str15, which keeps the CR and LF,
+            ' by three characters.
+            RTSQL.Text = Mid(RTSQL.Text, 1, InStrRev(RTSQL.Text, ",") - 1)
             str15 = Mid(str15, 1, Len(str15) - 3)
             RTSQL.AppendText(vbCrLf)
             str15 = str15 & vbCrLf

@@ -107,9 +107,9 @@ Partial Public Class frmHome
                         If arrTable(1, z) = "bigint" Or arrTable(1, z) = "decimal" Or arrTable(1, z) = "float" Or arrTable(1, z) = "int" Or _
                         arrTable(1, z) = "money" Or arrTable(1, z) = "numeric" Or arrTable(1, z) = "real" Or arrTable(1, z) = "smallint" Or _
                         arrTable(1, z) = "smallmoney" Or arrTable(1, z) = "tinyint" Then
-                            RTSQL.AppendText("WHERE" & vbCrLf & "     [" & arrTable(9, z) & "] = <>" & vbCrLf)
+                            RTSQL.AppendText("WHERE" & vbCrLf & "     " & arrTable(9, z) & " = <>" & vbCrLf)
                         Else
-                            RTSQL.AppendText("WHERE" & vbCrLf & "     [" & arrTable(9, z) & "] = '<>'" & vbCrLf)
+                            RTSQL.AppendText("WHERE" & vbCrLf & "     " & arrTable(9, z) & " = '<>'" & vbCrLf)
                         End If
                         ' Setting z to its last value makes the loop stop after the first match,
                         ' so only one WHERE line is written.
@@ -154,9 +154,9 @@ Partial Public Class frmHome
                         If arrTable(1, z) = "bigint" Or arrTable(1, z) = "decimal" Or arrTable(1, z) = "float" Or arrTable(1, z) = "int" Or _
                         arrTable(1, z) = "money" Or arrTable(1, z) = "numeric" Or arrTable(1, z) = "real" Or arrTable(1, z) = "smallint" Or _
                         arrTable(1, z) = "smallmoney" Or arrTable(1, z) = "tinyint" Then
-                            RTSQL.AppendText("WHERE" & vbCrLf & "     [" & arrTable(9, z) & "] = <>" & vbCrLf)
+                            RTSQL.AppendText("WHERE" & vbCrLf & "     " & arrTable(9, z) & " = <>" & vbCrLf)
                         Else
-                            RTSQL.AppendText("WHERE" & vbCrLf & "     [" & arrTable(9, z) & "] = '<>'" & vbCrLf)
+                            RTSQL.AppendText("WHERE" & vbCrLf & "     " & arrTable(9, z) & " = '<>'" & vbCrLf)
                         End If
                         z = limit - 1
                     End If

@@ -80,9 +80,9 @@ Partial Public Class frmHome
                     Next
                 Next
             Next
-            ' The box stores a line break as one character, so cutting two drops the last comma
-            ' and newline. The line break is then appended again.
-            RTSQL.Text = Mid(RTSQL.Text, 1, Len(RTSQL.Text) - 2)
+            ' Cutting at the last comma drops it and the line break after it, however many
+            ' characters the box counts for a line break. The line break is then appended again.
+            RTSQL.Text = Mid(RTSQL.Text, 1, InStrRev(RTSQL.Text, ",") - 1)
             ' Three characters are cut here because str3 uses vbCrLf. For example, "     @Id int,"
             ' & vbCrLf becomes "     @Id int".
             str3 = Mid(str3, 1, Len(str3) - 3)

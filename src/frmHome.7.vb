@@ -97,10 +97,10 @@ Partial Public Class frmHome
                     Next z
                 Next k
             Next j
-            ' RichTextBox.Text reports line breaks as a single character, so two characters remove
-            ' the last comma and break. str19 uses vbCrLf, so three are removed there. At least
-            ' one key column must have been appended, or this trims the CREATE line instead.
-            RTSQL.Text = Mid(RTSQL.Text, 1, Len(RTSQL.Text) - 2)
+            ' Cutting at the last comma removes it and the break after it, however many characters
+            ' the box counts for a line break. str19 uses vbCrLf, so three are removed there. At
+            ' least one key column must have been appended, or there is no comma to cut at.
+            RTSQL.Text = Mid(RTSQL.Text, 1, InStrRev(RTSQL.Text, ",") - 1)
             str19 = Mid(str19, 1, Len(str19) - 3)
             RTSQL.AppendText(vbCrLf)
             str19 = str19 & vbCrLf

@@ -67,9 +67,9 @@ Partial Public Class frmHome
         'Add ROWVERSION to UPDATE and SELECT Proc
         '----------
         If strRowVersion <> "" Then
-            ' The RichTextBox keeps each line break as one character, so the display is cut by one
-            ' character and str11 by two (vbCrLf). The last parameter then gets its comma.
-            RTSQL.Text = Mid(RTSQL.Text, 1, Len(RTSQL.Text) - 1)
+            ' The last line break is dropped, from the display however it counts a line break and
+            ' from str11 as two characters (vbCrLf). The last parameter then gets its comma.
+            RTSQL.Text = RTSQL.Text.TrimEnd(ControlChars.Cr, ControlChars.Lf)
             str11 = Mid(str11, 1, Len(str11) - 2)
 
             RTSQL.AppendText("," & vbCrLf)
@@ -154,7 +154,7 @@ Partial Public Class frmHome
         If strRowVersion <> "" Then
             ' Removes the line break after the last WHERE condition so the row-version test joins
             ' it with AND.
-            RTSQL.Text = Mid(RTSQL.Text, 1, Len(RTSQL.Text) - 1)
+            RTSQL.Text = RTSQL.Text.TrimEnd(ControlChars.Cr, ControlChars.Lf)
             str11 = Mid(str11, 1, Len(str11) - 2)
 
             RTSQL.AppendText(" AND" & vbCrLf)
