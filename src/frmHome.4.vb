@@ -6,10 +6,10 @@ Partial Public Class frmHome
         Cursor = Cursors.WaitCursor
         RTSQL.Clear()
         ''''''''''''SAVE OPTION'''''''''''''''''''
-        SaveSetting("EazySQL", "Settings", "SQLAuth", rbSQLServer.Checked)
-        SaveSetting("EazySQL", "Settings", "WinAuth", rbWindows.Checked)
-        SaveSetting("EazySQL", "Settings", "Statement", rbStatement.Checked)
-        SaveSetting("EazySQL", "Settings", "Procedure", rbStoredProc.Checked)
+        SaveSetting("ObdaTor", "Settings", "SQLAuth", rbSQLServer.Checked)
+        SaveSetting("ObdaTor", "Settings", "WinAuth", rbWindows.Checked)
+        SaveSetting("ObdaTor", "Settings", "Statement", rbStatement.Checked)
+        SaveSetting("ObdaTor", "Settings", "Procedure", rbStoredProc.Checked)
         '''''''''''''''''''master DB'''''''''''''''
         getProgramSettings()
 

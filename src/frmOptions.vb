@@ -21,18 +21,18 @@ Partial Public Class frmOptions
     Private Sub frmOptions_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' A missing key comes back as "", and that reads as checked, matching the designer
         ' default. A stored value must be text that CBool accepts, as written by btnOK_Click.
-        CBTB11.Checked = CBool(IIf(GetSetting("EazySQL", "Settings", "CBTB11", "") = "", True, GetSetting("EazySQL", "Settings", "CBTB11", "")))
-        CBTB12.Checked = CBool(IIf(GetSetting("EazySQL", "Settings", "CBTB12", "") = "", True, GetSetting("EazySQL", "Settings", "CBTB12", "")))
+        CBTB11.Checked = CBool(IIf(GetSetting("ObdaTor", "Settings", "CBTB11", "") = "", True, GetSetting("ObdaTor", "Settings", "CBTB11", "")))
+        CBTB12.Checked = CBool(IIf(GetSetting("ObdaTor", "Settings", "CBTB12", "") = "", True, GetSetting("ObdaTor", "Settings", "CBTB12", "")))
         ' The designer text is the fallback, so on first run "sproc_", "Select" and so on are
         ' kept.
-        txtAll.Text = GetSetting("EazySQL", "Settings", "Prefix", txtAll.Text)
-        txtSelect.Text = GetSetting("EazySQL", "Settings", "Select", txtSelect.Text)
-        txtInsert.Text = GetSetting("EazySQL", "Settings", "Insert", txtInsert.Text)
-        txtUpdate.Text = GetSetting("EazySQL", "Settings", "Update", txtUpdate.Text)
-        txtDelete.Text = GetSetting("EazySQL", "Settings", "Delete", txtDelete.Text)
-        txtView.Text = GetSetting("EazySQL", "Settings", "View", txtView.Text)
-        CBTB31.Checked = CBool(IIf(GetSetting("EazySQL", "Settings", "CBTB31", "") = "", True, GetSetting("EazySQL", "Settings", "CBTB31", "")))
-        txtUserRole.Text = GetSetting("EazySQL", "Settings", "UserRole", txtUserRole.Text)
+        txtAll.Text = GetSetting("ObdaTor", "Settings", "Prefix", txtAll.Text)
+        txtSelect.Text = GetSetting("ObdaTor", "Settings", "Select", txtSelect.Text)
+        txtInsert.Text = GetSetting("ObdaTor", "Settings", "Insert", txtInsert.Text)
+        txtUpdate.Text = GetSetting("ObdaTor", "Settings", "Update", txtUpdate.Text)
+        txtDelete.Text = GetSetting("ObdaTor", "Settings", "Delete", txtDelete.Text)
+        txtView.Text = GetSetting("ObdaTor", "Settings", "View", txtView.Text)
+        CBTB31.Checked = CBool(IIf(GetSetting("ObdaTor", "Settings", "CBTB31", "") = "", True, GetSetting("ObdaTor", "Settings", "CBTB31", "")))
+        txtUserRole.Text = GetSetting("ObdaTor", "Settings", "UserRole", txtUserRole.Text)
     End Sub
 
 
@@ -43,18 +43,18 @@ Partial Public Class frmOptions
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         ' CStr of a Boolean gives "True" or "False", which CBool in frmOptions_Load reads
         ' back.
-        SaveSetting("EazySQL", "Settings", "CBTB11", CStr(CBTB11.Checked))
-        SaveSetting("EazySQL", "Settings", "CBTB12", CStr(CBTB12.Checked))
+        SaveSetting("ObdaTor", "Settings", "CBTB11", CStr(CBTB11.Checked))
+        SaveSetting("ObdaTor", "Settings", "CBTB12", CStr(CBTB12.Checked))
 
-        SaveSetting("EazySQL", "Settings", "Prefix", txtAll.Text)
-        SaveSetting("EazySQL", "Settings", "Select", txtSelect.Text)
-        SaveSetting("EazySQL", "Settings", "Insert", txtInsert.Text)
-        SaveSetting("EazySQL", "Settings", "Update", txtUpdate.Text)
-        SaveSetting("EazySQL", "Settings", "Delete", txtDelete.Text)
-        SaveSetting("EazySQL", "Settings", "View", txtView.Text)
+        SaveSetting("ObdaTor", "Settings", "Prefix", txtAll.Text)
+        SaveSetting("ObdaTor", "Settings", "Select", txtSelect.Text)
+        SaveSetting("ObdaTor", "Settings", "Insert", txtInsert.Text)
+        SaveSetting("ObdaTor", "Settings", "Update", txtUpdate.Text)
+        SaveSetting("ObdaTor", "Settings", "Delete", txtDelete.Text)
+        SaveSetting("ObdaTor", "Settings", "View", txtView.Text)
 
-        SaveSetting("EazySQL", "Settings", "CBTB31", CStr(CBTB31.Checked))
-        SaveSetting("EazySQL", "Settings", "UserRole", txtUserRole.Text)
+        SaveSetting("ObdaTor", "Settings", "CBTB31", CStr(CBTB31.Checked))
+        SaveSetting("ObdaTor", "Settings", "UserRole", txtUserRole.Text)
 
         Me.Close()
     End Sub
