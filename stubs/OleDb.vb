@@ -64,15 +64,15 @@ Namespace Global.System.Data.OleDb
         Public Sub Open()
             Server = CStr(settings("Data Source"))
             Database = CStr(settings("Initial Catalog"))
-            Dim file As String = ":memory:"
-            If Not String.Equals(Database, "master", StringComparison.OrdinalIgnoreCase) Then
-                file = Path.Combine(Server, Database & ".db")
-            End If
             If Not Directory.Exists(Server) Then
                 Throw New OleDbException("SQL Server does not exist or access denied.")
             End If
-            If file <> ":memory:" AndAlso Not IO.File.Exists(file) Then
-                Throw New OleDbException("Cannot open database """ & Database & """ requested by the login.")
+            Dim file As String = ":memory:"
+            If Not String.Equals(Database, "master", StringComparison.OrdinalIgnoreCase) Then
+                file = Path.Combine(Server, Database & ".db")
+                If Not IO.File.Exists(file) Then
+                    Throw New OleDbException("Cannot open database """ & Database & """ requested by the login.")
+                End If
             End If
             Dim builder As New SqliteConnectionStringBuilder()
             builder.DataSource = file
