@@ -43,7 +43,7 @@ Partial Public Class frmHome
                     ' The For y = 0 To 0 loop runs once and exists only so GoTo nxt can skip a
                     ' column not flagged "Yes".
                     If arrTable(4, z) <> "Yes" Then GoTo nxt
-                    If arrTable(1, z) = "binary" Or arrTable(1, z) = "varbinary" Or arrTable(1, z) = "numeric" Or arrTable(1, z) = "char" Or arrTable(1, z) = "nchar" Or arrTable(1, z) = "nvarchar" Or arrTable(1, z) = "text" Or arrTable(1, z) = "varchar" Then
+                    If arrTable(1, z) = "binary" Or arrTable(1, z) = "varbinary" Or arrTable(1, z) = "numeric" Or arrTable(1, z) = "char" Or arrTable(1, z) = "nchar" Or arrTable(1, z) = "nvarchar" Or arrTable(1, z) = "varchar" Then
                         ' Lengths are capped at 8000, so a column of 10000 becomes varchar(8000).
                         RTSQL.AppendText("     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")" & vbCrLf)
                         str15 = str15 & "     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")" & vbCrLf
@@ -67,7 +67,7 @@ nxt:            Next y
                     For z = 0 To limit - 1
                         For y = 0 To 0
                             If arrTable(4, z) = "Yes" And arrTable(0, z) = arrTablePKey(3, j) Then
-                                If arrTable(1, z) = "binary" Or arrTable(1, z) = "varbinary" Or arrTable(1, z) = "numeric" Or arrTable(1, z) = "char" Or arrTable(1, z) = "nchar" Or arrTable(1, z) = "nvarchar" Or arrTable(1, z) = "text" Or arrTable(1, z) = "varchar" Then
+                                If arrTable(1, z) = "binary" Or arrTable(1, z) = "varbinary" Or arrTable(1, z) = "numeric" Or arrTable(1, z) = "char" Or arrTable(1, z) = "nchar" Or arrTable(1, z) = "nvarchar" Or arrTable(1, z) = "varchar" Then
                                     RTSQL.AppendText("     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")," & vbCrLf)
                                     str15 = str15 & "     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")," & vbCrLf
                                 Else
@@ -95,7 +95,7 @@ nxt:            Next y
                     ' Only the first column flagged "Yes" with a 1 in slot 5 is used, and it ends
                     ' the scan the same way.
                     If arrTable(4, z) = "Yes" And arrTable(5, z) = 1 Then
-                        If arrTable(1, z) = "binary" Or arrTable(1, z) = "varbinary" Or arrTable(1, z) = "numeric" Or arrTable(1, z) = "char" Or arrTable(1, z) = "nchar" Or arrTable(1, z) = "nvarchar" Or arrTable(1, z) = "text" Or arrTable(1, z) = "varchar" Then
+                        If arrTable(1, z) = "binary" Or arrTable(1, z) = "varbinary" Or arrTable(1, z) = "numeric" Or arrTable(1, z) = "char" Or arrTable(1, z) = "nchar" Or arrTable(1, z) = "nvarchar" Or arrTable(1, z) = "varchar" Then
                             RTSQL.AppendText("     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")" & vbCrLf)
                             str15 = str15 & "     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")" & vbCrLf
                         Else
@@ -136,7 +136,7 @@ nq1:            Next y
                             If arrTable(4, z) = "Yes" And arrTable(0, z) = arrTablePKey(3, j) Then
                                 ' Each key column adds "[col] = @col AND" plus a line break, so
                                 ' the conditions are joined with AND.
-                                strTemp1 = strTemp1 + "     [" + arrTablePKey(3, j) + "] = @" + arrTablePKey(3, j) + " AND" & vbCrLf
+                                strTemp1 = strTemp1 + "     [" + arrTablePKey(3, j) + "] = @" + arrTable(10, z) + " AND" & vbCrLf
                             End If
                         Next y
                     Next z

@@ -184,9 +184,9 @@ Err_Handler:
         result = Err.Number
 
         ' Error 91 is raised when OpenSubKey returns Nothing because the registered-servers key is
-        ' absent. In that case the load ends here.
+        ' absent. Then no server is listed and the load goes on.
         If result = 91 Then
-            Exit Sub
+            Err.Clear()
         End If
 
 
@@ -314,8 +314,7 @@ Err_Handler:
 
         LinkLabel1.Links.Add(0, 16, "www.scriptbuilder.example")
         ' Links.Add takes a start position and a length, so the link covers the first 16
-        ' characters.
-        AddHandler LinkLabel1.LinkClicked, AddressOf LinkLabel1_LinkClicked
+        ' characters. LinkLabel1_LinkClicked is attached by its Handles clause.
         Me.Controls.Add(LinkLabel1)
     End Sub
 
@@ -571,6 +570,9 @@ Err_Handler:
             d1 += 1
             MsgBox(ex.ToString)
         Finally
+            If myOleDbConnection.State = ConnectionState.Open Then
+                myOleDbConnection.Close()
+            End If
         End Try
     End Sub
 

@@ -367,6 +367,8 @@ Partial Public Class frmHome
 
             End While
         End If
+        myDataReader.Close()
+        myOleDbConnection.Close()
 
         ' Needs strTable and ConnectionString already set, and it resets limit for the selection
         ' buttons.

@@ -63,6 +63,7 @@ Partial Public Class frmHome
 
                             arrTable(14, z) = IIf(FKAdditionalDisplayColumn = String.Empty, "No", "Yes")
                             FKAdditionalDisplayColumn = ""
+                            frmDisplayColumnMD.Dispose()
                             Refresh()
                             j = j + 1
                         End If
@@ -121,9 +122,9 @@ Partial Public Class frmHome
                 Next y
             Next z
             ' Drops the trailing comma and CR LF (3 characters), so "     Name," & vbCrLf becomes
-            ' "     Name". This relies on at least one column having been appended.
+            ' "     Name". strFieldsX1 stays empty when every ticked column is looked up.
             strFieldsX = Mid(strFieldsX, 1, Len(strFieldsX) - 3)
-            strFieldsX1 = Mid(strFieldsX1, 1, Len(strFieldsX1) - 3)
+            If strFieldsX1 <> "" Then strFieldsX1 = Mid(strFieldsX1, 1, Len(strFieldsX1) - 3)
 
             strSearch = "SELECT" & vbCrLf _
                         + strFieldsX + vbCrLf _
@@ -216,10 +217,11 @@ Partial Public Class frmHome
                 Next y
             Next z
 
-            strFields = Mid(strFields, 1, Len(strFields) - 3)
+            ' An identity column ticked alone leaves the three lists empty, and they stay so.
+            If strFields <> "" Then strFields = Mid(strFields, 1, Len(strFields) - 3)
             '#65
-            strFields1 = Mid(strFields1, 1, Len(strFields1) - 3)
-            strFields2 = Mid(strFields2, 1, Len(strFields2) - 3)
+            If strFields1 <> "" Then strFields1 = Mid(strFields1, 1, Len(strFields1) - 3)
+            If strFields2 <> "" Then strFields2 = Mid(strFields2, 1, Len(strFields2) - 3)
 
             ' With no primary key and no auto key, the first ticked column becomes the only seek
             ' field. Setting z to limit - 1 ends the loop after it.
@@ -360,9 +362,10 @@ Partial Public Class frmHome
             End If
 
             ' Removes the last five characters, "AND" plus CR LF, and keeps the space before them.
-            ' For example "     Id = <> AND" & vbCrLf ends as "     Id = <> ".
-            strChkFields = Mid(strChkFields, 1, Len(strChkFields) - 5)
-            strChkFields1 = Mid(strChkFields1, 1, Len(strChkFields1) - 5)
+            ' For example "     Id = <> AND" & vbCrLf ends as "     Id = <> ". With the identity
+            ' column left unticked there is no condition, and both stay empty.
+            If strChkFields <> "" Then strChkFields = Mid(strChkFields, 1, Len(strChkFields) - 5)
+            If strChkFields1 <> "" Then strChkFields1 = Mid(strChkFields1, 1, Len(strChkFields1) - 5)
 
             If rbStatement.Checked = True And RBSelect.Checked = True Then
                 StatSelect()

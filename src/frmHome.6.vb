@@ -42,7 +42,7 @@ Partial Public Class frmHome
             For z = 0 To limit - 1
                 For y = 0 To x
                     If arrTable(4, z) = "Yes" Then
-                        If arrTable(1, z) = "binary" Or arrTable(1, z) = "varbinary" Or arrTable(1, z) = "numeric" Or arrTable(1, z) = "char" Or arrTable(1, z) = "nchar" Or arrTable(1, z) = "nvarchar" Or arrTable(1, z) = "text" Or arrTable(1, z) = "varchar" Then
+                        If arrTable(1, z) = "binary" Or arrTable(1, z) = "varbinary" Or arrTable(1, z) = "numeric" Or arrTable(1, z) = "char" Or arrTable(1, z) = "nchar" Or arrTable(1, z) = "nvarchar" Or arrTable(1, z) = "varchar" Then
                             ' Lengths above 8000 are capped, so a varchar of length 10000 is
                             ' declared as varchar(8000).
                             RTSQL.AppendText("     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")" & vbCrLf)
@@ -68,7 +68,7 @@ Partial Public Class frmHome
                     For z = 0 To limit - 1
                         For y = 0 To x
                             If arrTable(4, z) = "Yes" And arrTable(0, z) = arrTablePKey(3, j) Then
-                                If arrTable(1, z) = "binary" Or arrTable(1, z) = "varbinary" Or arrTable(1, z) = "numeric" Or arrTable(1, z) = "char" Or arrTable(1, z) = "nchar" Or arrTable(1, z) = "nvarchar" Or arrTable(1, z) = "text" Or arrTable(1, z) = "varchar" Then
+                                If arrTable(1, z) = "binary" Or arrTable(1, z) = "varbinary" Or arrTable(1, z) = "numeric" Or arrTable(1, z) = "char" Or arrTable(1, z) = "nchar" Or arrTable(1, z) = "nvarchar" Or arrTable(1, z) = "varchar" Then
                                     RTSQL.AppendText("     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")," & vbCrLf)
                                     str3 = str3 & "     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")," & vbCrLf
                                 Else
@@ -97,7 +97,7 @@ Partial Public Class frmHome
             For z = 0 To limit - 1
                 For y = 0 To x
                     If arrTable(4, z) = "Yes" And arrTable(5, z) = 1 Then
-                        If arrTable(1, z) = "binary" Or arrTable(1, z) = "varbinary" Or arrTable(1, z) = "numeric" Or arrTable(1, z) = "char" Or arrTable(1, z) = "nchar" Or arrTable(1, z) = "nvarchar" Or arrTable(1, z) = "text" Or arrTable(1, z) = "varchar" Then
+                        If arrTable(1, z) = "binary" Or arrTable(1, z) = "varbinary" Or arrTable(1, z) = "numeric" Or arrTable(1, z) = "char" Or arrTable(1, z) = "nchar" Or arrTable(1, z) = "nvarchar" Or arrTable(1, z) = "varchar" Then
                             RTSQL.AppendText("     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")" & vbCrLf)
                             str3 = str3 & "     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")" & vbCrLf
                         Else
@@ -141,7 +141,7 @@ Partial Public Class frmHome
                             If arrTable(4, z) = "Yes" And arrTable(0, z) = arrTablePKey(3, j) Then
                                 ' Every key column adds one "[Col] = @Col AND" line, and the last
                                 ' AND is removed below.
-                                strTemp1 = strTemp1 + "     [" + arrTablePKey(3, j) + "] = @" + arrTablePKey(3, j) + " AND" & vbCrLf
+                                strTemp1 = strTemp1 + "     [" + arrTablePKey(3, j) + "] = @" + arrTable(10, z) + " AND" & vbCrLf
                             End If
                         Next
                     Next

@@ -49,10 +49,9 @@ Partial Public Class frmHome
                             Or arrTable(1, z) = "char" _
                             Or arrTable(1, z) = "nchar" _
                             Or arrTable(1, z) = "nvarchar" _
-                            Or arrTable(1, z) = "text" _
                             Or arrTable(1, z) = "varchar" Then
                             ' Lengths over 8000 are written as 8000. For example, a length of
-                            ' 2147483647 becomes "(8000)".
+                            ' 10000 becomes "(8000)".
                             RTSQL.AppendText("     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")" & vbCrLf)
                             str19 = str19 & "     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")" & vbCrLf
                         Else
@@ -84,7 +83,6 @@ Partial Public Class frmHome
                                     Or arrTable(1, z) = "char" _
                                     Or arrTable(1, z) = "nchar" _
                                     Or arrTable(1, z) = "nvarchar" _
-                                    Or arrTable(1, z) = "text" _
                                     Or arrTable(1, z) = "varchar" Then
                                     RTSQL.AppendText("     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")," & vbCrLf)
                                     str19 = str19 & "     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")," & vbCrLf
@@ -118,7 +116,6 @@ Partial Public Class frmHome
                             Or arrTable(1, z) = "char" _
                             Or arrTable(1, z) = "nchar" _
                             Or arrTable(1, z) = "nvarchar" _
-                            Or arrTable(1, z) = "text" _
                             Or arrTable(1, z) = "varchar" Then
                             RTSQL.AppendText("     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")" & vbCrLf)
                             str19 = str19 & "     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")" & vbCrLf
@@ -179,12 +176,12 @@ Partial Public Class frmHome
                         For y = 0 To 0
                             If (arrTable(4, z) = "Yes") And (arrTable(0, z) = arrTablePKey(3, j)) Then
                                 If Haan > 0 Then
-                                    ' Both the column and the parameter name come from
-                                    ' arrTablePKey(3, j), while the declarations used arrTable(10,
-                                    ' z). The two must match or the procedure will not compile.
-                                    strTemp1 = strTemp1 & "     " & mCBTB12 & "[" & strTable & "].[" + arrTablePKey(3, j) + "] = @" + arrTablePKey(3, j) + " AND" & vbCrLf
+                                    ' The parameter is named after arrTable(10, z), as in the
+                                    ' declarations. The two must match or the procedure will not
+                                    ' compile.
+                                    strTemp1 = strTemp1 & "     " & mCBTB12 & "[" & strTable & "].[" + arrTablePKey(3, j) + "] = @" + arrTable(10, z) + " AND" & vbCrLf
                                 Else
-                                    strTemp1 = strTemp1 + "     [" + arrTablePKey(3, j) + "] = @" + arrTablePKey(3, j) + " AND" & vbCrLf
+                                    strTemp1 = strTemp1 + "     [" + arrTablePKey(3, j) + "] = @" + arrTable(10, z) + " AND" & vbCrLf
                                 End If
                             End If
                         Next y

@@ -54,7 +54,7 @@ Partial Public Class frmHome
                     If arrTable(5, z) <> 1 Then
                         ' Only the column where x equals fldCount gets no trailing comma.
                         If x <> fldCount Then
-                            If arrTable(1, z) = "binary" Or arrTable(1, z) = "varbinary" Or arrTable(1, z) = "numeric" Or arrTable(1, z) = "char" Or arrTable(1, z) = "nchar" Or arrTable(1, z) = "nvarchar" Or arrTable(1, z) = "text" Or arrTable(1, z) = "varchar" Then
+                            If arrTable(1, z) = "binary" Or arrTable(1, z) = "varbinary" Or arrTable(1, z) = "numeric" Or arrTable(1, z) = "char" Or arrTable(1, z) = "nchar" Or arrTable(1, z) = "nvarchar" Or arrTable(1, z) = "varchar" Then
                                 ' Length is capped at 8000, the SQL Server limit for sized types.
                                 ' A length of 10000 gives varchar(8000).
                                 RTSQL.AppendText("     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")," + vbNewLine)
@@ -67,7 +67,7 @@ Partial Public Class frmHome
                                 str7 = str7 & "     @" & arrTable(10, z) & " " & arrTable(1, z) & "," + vbNewLine
                             End If
                         Else
-                            If arrTable(1, z) = "binary" Or arrTable(1, z) = "varbinary" Or arrTable(1, z) = "numeric" Or arrTable(1, z) = "char" Or arrTable(1, z) = "nchar" Or arrTable(1, z) = "nvarchar" Or arrTable(1, z) = "text" Or arrTable(1, z) = "varchar" Then
+                            If arrTable(1, z) = "binary" Or arrTable(1, z) = "varbinary" Or arrTable(1, z) = "numeric" Or arrTable(1, z) = "char" Or arrTable(1, z) = "nchar" Or arrTable(1, z) = "nvarchar" Or arrTable(1, z) = "varchar" Then
                                 RTSQL.AppendText("     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")" + vbNewLine)
 
                                 str7 = str7 & "     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")" + vbNewLine

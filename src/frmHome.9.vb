@@ -41,7 +41,7 @@ Partial Public Class frmHome
                     ' x counts only columns marked "Yes", so fldCount must equal that count.
                     ' Otherwise the closing parameter keeps its comma or loses it too early.
                     If x <> fldCount Then
-                        If (arrTable(1, z) = "binary") Or (arrTable(1, z) = "varbinary") Or (arrTable(1, z) = "numeric") Or (arrTable(1, z) = "char") Or (arrTable(1, z) = "nchar") Or (arrTable(1, z) = "nvarchar") Or (arrTable(1, z) = "text") Or (arrTable(1, z) = "varchar") Then
+                        If (arrTable(1, z) = "binary") Or (arrTable(1, z) = "varbinary") Or (arrTable(1, z) = "numeric") Or (arrTable(1, z) = "char") Or (arrTable(1, z) = "nchar") Or (arrTable(1, z) = "nvarchar") Or (arrTable(1, z) = "varchar") Then
                             ' Sized types take the column length, capped at 8000. For example, a
                             ' varchar of length 10000 is declared varchar(8000).
                             RTSQL.AppendText("     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")," & vbCrLf)
@@ -51,7 +51,7 @@ Partial Public Class frmHome
                             str11 = str11 & "     @" & arrTable(10, z) & " " & arrTable(1, z) & "," & vbCrLf
                         End If
                     Else
-                        If (arrTable(1, z) = "binary") Or (arrTable(1, z) = "varbinary") Or (arrTable(1, z) = "numeric") Or (arrTable(1, z) = "char") Or (arrTable(1, z) = "nchar") Or (arrTable(1, z) = "nvarchar") Or (arrTable(1, z) = "text") Or (arrTable(1, z) = "varchar") Then
+                        If (arrTable(1, z) = "binary") Or (arrTable(1, z) = "varbinary") Or (arrTable(1, z) = "numeric") Or (arrTable(1, z) = "char") Or (arrTable(1, z) = "nchar") Or (arrTable(1, z) = "nvarchar") Or (arrTable(1, z) = "varchar") Then
                             RTSQL.AppendText("     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")" & vbCrLf)
                             str11 = str11 & "     @" & arrTable(10, z) & " " & arrTable(1, z) & "(" & IIf(arrTable(2, z) > 8000, 8000, arrTable(2, z)) & ")" & vbCrLf
                         Else
@@ -116,9 +116,9 @@ Partial Public Class frmHome
                     For z = 0 To limit - 1
                         For y = 0 To 0
                             If arrTable(4, z) = "Yes" And arrTable(0, z) = arrTablePKey(3, j) Then
-                                ' The parameter name here is the key column name itself, not
-                                ' arrTable(10, z).
-                                strTemp = strTemp + "     [" + arrTablePKey(3, j) + "] = @" + arrTablePKey(3, j) + " AND" & vbCrLf
+                                ' The parameter is named after arrTable(10, z), the key column's
+                                ' name with underscores for blanks, as declared above.
+                                strTemp = strTemp + "     [" + arrTablePKey(3, j) + "] = @" + arrTable(10, z) + " AND" & vbCrLf
                             End If
                         Next
                     Next

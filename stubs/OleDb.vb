@@ -127,11 +127,14 @@ Namespace Global.System.Data.OleDb
                 String.Equals(text, "sp_databases", StringComparison.OrdinalIgnoreCase) Then
                 Return New OleDbDataReader(Databases().CreateDataReader())
             End If
-            Return New OleDbDataReader(Prepare().ExecuteReader())
+            Dim command As SqliteCommand = Prepare()
+            Return New OleDbDataReader(command.ExecuteReader(), command)
         End Function
 
         Public Function ExecuteNonQuery() As Integer
-            Return Prepare().ExecuteNonQuery()
+            Using command As SqliteCommand = Prepare()
+                Return command.ExecuteNonQuery()
+            End Using
         End Function
 
         ' sp_databases: each database file of the server folder, its size in kilobytes.
@@ -180,9 +183,12 @@ Namespace Global.System.Data.OleDb
 
     Public Class OleDbDataReader
         Private ReadOnly source As IDataReader
+        Private ReadOnly command As IDisposable
 
-        Friend Sub New(ByVal source As IDataReader)
+        ' A command given is let go with the reader, so that closing the connection closes its file.
+        Friend Sub New(ByVal source As IDataReader, Optional ByVal command As IDisposable = Nothing)
             Me.source = source
+            Me.command = command
         End Sub
 
         Public Function Read() As Boolean
@@ -206,6 +212,7 @@ Namespace Global.System.Data.OleDb
 
         Public Sub Close()
             source.Close()
+            If command IsNot Nothing Then command.Dispose()
         End Sub
     End Class
 

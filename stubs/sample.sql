@@ -44,3 +44,8 @@ CREATE TABLE Notes (
     Title varchar(50),
     Body text
 );
+CREATE TABLE Shippers (
+    [Shipper ID] int NOT NULL PRIMARY KEY,
+    CompanyName nvarchar(40) NOT NULL,
+    Notes text
+);

@@ -21,7 +21,7 @@ Public Class DatabaseTests
     <Fact>
     Sub GetTablesListsTheUserTablesSorted()
         Using form As frmHome = Connected()
-            Assert.Equal({"AuditLog", "Customers", "Employees", "Notes", "Order Details", "Orders", "Products"},
+            Assert.Equal({"AuditLog", "Customers", "Employees", "Notes", "Order Details", "Orders", "Products", "Shippers"},
                          form.cmbMaster.Items.Cast(Of String)())
         End Using
     End Sub
@@ -33,6 +33,9 @@ Public Class DatabaseTests
             Assert.Equal({"CustomerID", "CompanyName", "ContactName", "City", "Region", "Notes"}, form.chkMaster.Items.Cast(Of String)())
             Assert.Equal("RowVer", strRowVersion)
             Assert.True(form.btnGenerate.Enabled)
+            ' Every connection that reading the table opened is closed again.
+            Dim openFiles As New Diagnostics.ProcessStartInfo("find", "/proc/" & Diagnostics.Process.GetCurrentProcess().Id & "/fd -lname " & Path.Combine(Server, "Sample.db")) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+            Assert.Equal("", Diagnostics.Process.Start(openFiles).StandardOutput.ReadToEnd())
             form.cmbMaster.SelectedItem = "Order Details"
             Assert.Equal({"OrderID", "ProductID"}, {arrTablePKey(3, 0), arrTablePKey(3, 1)})
             Assert.Equal({"Yes", "Products", "ProductID"}, {arrTable(6, 1), arrTable(7, 1), arrTable(8, 1)})

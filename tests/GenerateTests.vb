@@ -60,6 +60,25 @@ WHERE
     End Sub
 
     <Fact>
+    Sub AnIdentityTickedAloneOrLeftOutStillGivesTheStatement()
+        Using form As frmHome = Connected("AuditLog")
+            Assert.Equal("SELECT
+     [LogID]
+FROM
+     [dbo].[AuditLog]
+WHERE
+     [LogID] = <> 
+", Generated(form, "LogID"))
+            form.btnClearAllM.PerformClick()
+            Assert.StartsWith("SELECT
+     [Message]
+FROM
+     [dbo].[AuditLog]
+WHERE", Generated(form, "Message"))
+        End Using
+    End Sub
+
+    <Fact>
     Sub ViewJoinsTheTablesOwnForeignKeyUnderAnAlias()
         Using form As frmHome = Connected("Employees")
             form.RBView.Checked = True
@@ -103,6 +122,28 @@ FROM
      [dbo].[Orders]
 WHERE
      [dbo].[Orders].[OrderID] = <> 
+", text)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub AViewOfLookupsAloneJoinsEachOne()
+        Using form As frmHome = Connected("Order Details")
+            form.RBView.Checked = True
+            Dim text As String = Nothing
+            Answering(Sub() text = Generated(form, "OrderID", "ProductID"), Choose("OrderDate"), Choose("Product Name"))
+            Assert.Equal("SELECT
+     [dbo].[Orders].[OrderDate],
+     [dbo].[Products].[Product Name]
+FROM
+     [dbo].[Order Details],
+     [dbo].[Orders],
+     [dbo].[Products]
+WHERE
+     [dbo].[Order Details].[OrderID] = [dbo].[Orders].[OrderID] AND
+     [dbo].[Order Details].[ProductID] = [dbo].[Products].[ProductID] AND
+     [dbo].[Order Details].[OrderID] = <> AND
+     [dbo].[Order Details].[ProductID] = <> 
 ", text)
         End Using
     End Sub
@@ -165,6 +206,19 @@ GO
                 Assert.Contains("CREATE PROCEDURE [dbo].[sproc_Order_Details" & kind & "] ", text)
             Next
             Assert.DoesNotContain("," & vbLf & "AS", text)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub ParametersAreDeclaredAsTheServerTakesThem()
+        Using form As frmHome = Connected("Shippers")
+            form.rbStoredProc.Checked = True
+            form.RBAll.Checked = True
+            Dim text As String = Generated(form, "Notes")
+            Assert.Contains("     @Notes text" & vbLf & "AS", text)
+            Assert.DoesNotContain("text(", text)
+            Assert.Contains("     [Shipper ID] = @Shipper_ID" & vbLf & "END", text)
+            Assert.DoesNotContain("@Shipper ID", text)
         End Using
     End Sub
 

@@ -17,7 +17,7 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Sub FirstStartShowsThePlaceholderAndWithoutRegisteredServersStopsEarly()
+    Sub FirstStartShowsThePlaceholderAndWithoutRegisteredServersStillWritesTheDefaults()
         Using form As frmHome = Home()
             Assert.Equal("[Server Name]", form.cmbServer.Text)
         End Using
@@ -26,7 +26,26 @@ Public Class StartTests
         Using form As New frmHome()
             form.Show()
             Assert.Empty(form.cmbServer.Items)
-            Assert.Equal("", GetSetting("ObdaTor", "Settings", "Prefix"))
+            Assert.Equal("[Server Name]", form.cmbServer.Text)
+            Assert.Equal("sproc_", GetSetting("ObdaTor", "Settings", "Prefix"))
+        End Using
+    End Sub
+
+    <Fact>
+    Sub TheLinkHandsItsAddressToTheShellOnce()
+        ' Mono runs an address as a program where one of that name is on the PATH; this one writes
+        ' down each run.
+        Dim opener As String = Path.Combine(Server, "www.scriptbuilder.example")
+        Dim opened As String = Path.Combine(Server, "opened")
+        File.WriteAllText(opener, "#!/bin/sh" & vbLf & "echo ""$0"" >> '" & opened & "'" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x " & opener).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", Server & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Using form As frmHome = Home()
+            Dim link As LinkLabel = form.LinkLabel1
+            link.GetType().GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links.Cast(Of LinkLabel.Link)().Single(Function(l) l.LinkData IsNot Nothing))})
+            Threading.Thread.Sleep(1000)
+            Assert.Equal({opener}, File.ReadAllLines(opened))
         End Using
     End Sub
 
