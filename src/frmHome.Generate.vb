@@ -20,7 +20,7 @@ Partial Public Class frmHome
                 arrTable(4, z) = "No"
             Next y
         Next z
-        Haan = 0
+        FKCount = 0
 
         ' With nothing ticked, only the settings are saved and the output stays cleared.
         If chkMaster.CheckedItems.Count > 0 Then
@@ -81,9 +81,9 @@ Partial Public Class frmHome
                     Next y
                 Next z
             End If
-            ' Haan counts the lookup columns chosen in the dialog. When it is above 0 the query
+            ' FKCount counts the lookup columns chosen in the dialog. When it is above 0 the query
             ' joins other tables, so plain columns are prefixed with the table name below.
-            Haan = j
+            FKCount = j
 
             Cursor = Cursors.WaitCursor
 
@@ -105,7 +105,7 @@ Partial Public Class frmHome
                                   & ".[" & arrTable(11, z) & "]," & vbCrLf
                             End If
                         Else
-                            If Haan > 0 Then
+                            If FKCount > 0 Then
                                 strFieldsX = strFieldsX _
                                   + Space(5) + mCBTB12 + "" + strTableB + "." & arrTable(9, z) & "," & vbCrLf
                             Else
@@ -208,7 +208,6 @@ Partial Public Class frmHome
                     ' left out of the field, parameter and assignment lists.
                     If arrTable(4, z) = "Yes" And arrTable(5, z) <> 1 Then
                         strFields = strFields + Space(5) + arrTable(9, z) + "," & vbCrLf
-                        '#65
                         strFields1 = strFields1 + Space(5) + "@" + arrTable(10, z) + "," & vbCrLf
                         strFields2 = strFields2 + Space(5) + arrTable(9, z) + " = " _
                                                 + "@" + arrTable(10, z) + "," & vbCrLf
@@ -219,7 +218,6 @@ Partial Public Class frmHome
 
             ' An identity column ticked alone leaves the three lists empty, and they stay so.
             If strFields <> "" Then strFields = Mid(strFields, 1, Len(strFields) - 3)
-            '#65
             If strFields1 <> "" Then strFields1 = Mid(strFields1, 1, Len(strFields1) - 3)
             If strFields2 <> "" Then strFields2 = Mid(strFields2, 1, Len(strFields2) - 3)
 
@@ -281,7 +279,6 @@ Partial Public Class frmHome
                                 ' Numeric types get the value placeholder unquoted. All other
                                 ' types get it in single quotes.
                                 If arrTable(4, z) = "Yes" And arrTable(0, z) = arrTablePKey(3, j) Then
-                                    '#27
                                     If arrTable(1, z) = "bit" _
                                         Or arrTable(1, z) = "bigint" _
                                         Or arrTable(1, z) = "decimal" _
@@ -296,7 +293,7 @@ Partial Public Class frmHome
                                         ' When joins are present the key is qualified by table
                                         ' name. strChkFields1 stays unqualified for the join-free
                                         ' query.
-                                        If Haan > 0 Then
+                                        If FKCount > 0 Then
                                             strChkFields = strChkFields + Space(5) + mCBTB12 + "[" + strTable + "]." & _
                                                            arrTable(9, z) & " = <> AND" & vbCrLf
                                         Else
@@ -305,7 +302,7 @@ Partial Public Class frmHome
 
                                         strChkFields1 = strChkFields1 + Space(5) & arrTable(9, z) & " = <> AND" & vbCrLf
                                     Else
-                                        If Haan > 0 Then
+                                        If FKCount > 0 Then
                                             strChkFields = strChkFields + Space(5) + mCBTB12 + "[" + strTable + "]." & _
                                                            arrTable(9, z) & " = '<>' AND" & vbCrLf
                                         Else
@@ -326,7 +323,6 @@ Partial Public Class frmHome
                 For z = 0 To limit - 1
                     For y = 0 To 0
                         If arrTable(4, z) = "Yes" And arrTable(9, z) = seekField(0) Then
-                            '#27
                             If arrTable(1, z) = "bit" _
                                     Or arrTable(1, z) = "bigint" _
                                     Or arrTable(1, z) = "decimal" _
@@ -338,7 +334,7 @@ Partial Public Class frmHome
                                     Or arrTable(1, z) = "smallint" _
                                     Or arrTable(1, z) = "smallmoney" _
                                     Or arrTable(1, z) = "tinyint" Then
-                                If Haan > 0 Then
+                                If FKCount > 0 Then
                                     strChkFields = strChkFields + Space(5) + mCBTB12 + "[" + strTable + "]." & _
                                                    arrTable(9, z) & " = <> AND" & vbCrLf
                                 Else
@@ -347,7 +343,7 @@ Partial Public Class frmHome
 
                                 strChkFields1 = strChkFields1 + Space(5) & arrTable(9, z) & " = <> AND" & vbCrLf
                             Else
-                                If Haan > 0 Then
+                                If FKCount > 0 Then
                                     strChkFields = strChkFields + Space(5) + mCBTB12 + "[" + strTable + "]." & _
                                                    arrTable(9, z) & " = '<>' AND" & vbCrLf
                                 Else

@@ -6,7 +6,7 @@ Imports System
 Partial Public Class frmHome
     Inherits System.Windows.Forms.Form
 
-#Region "Buscar"
+#Region "Operation Radio Buttons"
 
     ''' <summary>
     ''' CheckedChanged fires on unchecking as well as checking, so one switch runs two of these

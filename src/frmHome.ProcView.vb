@@ -148,9 +148,9 @@ Partial Public Class frmHome
             For z = 0 To limit - 1
                 For y = 0 To 0
                     If arrTable(4, z) = "Yes" Then
-                        ' When Haan is above zero, each column is qualified with mCBTB12 and the
+                        ' When FKCount is above zero, each column is qualified with mCBTB12 and the
                         ' bracketed table name.
-                        If Haan > 0 Then
+                        If FKCount > 0 Then
                             RTSQL.AppendText("     " & mCBTB12 & "[" & strTable & "]." & arrTable(9, z) & " = @" & arrTable(10, z) & vbCrLf)
                             str19 = str19 & "     " & mCBTB12 & "[" & strTable & "]." & arrTable(9, z) & " = @" & arrTable(10, z) & vbCrLf
                         Else
@@ -175,7 +175,7 @@ Partial Public Class frmHome
                     For z = 0 To limit - 1
                         For y = 0 To 0
                             If (arrTable(4, z) = "Yes") And (arrTable(0, z) = arrTablePKey(3, j)) Then
-                                If Haan > 0 Then
+                                If FKCount > 0 Then
                                     ' The parameter is named after arrTable(10, z), as in the
                                     ' declarations. The two must match or the procedure will not
                                     ' compile.
@@ -202,7 +202,7 @@ Partial Public Class frmHome
             For z = 0 To limit - 1
                 For y = 0 To 0
                     If (arrTable(4, z) = "Yes") And (arrTable(5, z) = 1) Then
-                        If Haan > 0 Then
+                        If FKCount > 0 Then
                             RTSQL.AppendText("     " & mCBTB12 & "[" & strTable & "]." & arrTable(9, z) & " = @" & arrTable(10, z) & vbCrLf)
                             str19 = str19 & "     " & mCBTB12 & "[" & strTable & "]." & arrTable(9, z) & " = @" & arrTable(10, z) & vbCrLf
                         Else

@@ -31,7 +31,7 @@ Module modVariables
     ''' </summary>
     Public swCopy As String = 1
 
-	Public Haan As Integer
+	Public FKCount As Integer
 	Public strTemp As String
 	Public strTemp1 As String
 	Public strFields As String
