@@ -76,7 +76,7 @@ Partial Public Class frmDisplayColumnMD
 
 	Private Sub cmbDisplayColumn_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbDisplayColumn.SelectedIndexChanged
 		' Every selection overwrites FKDisplayColumn. OK only closes the form.
-		FKDisplayColumn = CType(sender.text, String)
+		FKDisplayColumn = sender.text
 	End Sub
 
 End Class

@@ -231,7 +231,7 @@ Err_Handler:
         myOleDbConnection = New OleDbConnection(ConnectionString)
         myOleDbCommand = New OleDbCommand("sp_pkeys", myOleDbConnection)
         myOleDbCommand.CommandType = CommandType.StoredProcedure
-        myOleDbCommand.Parameters.Add("@table_name", "" & cmbMaster.Text & "")
+        myOleDbCommand.Parameters.Add("@table_name", cmbMaster.Text)
         Try
 
             myOleDbConnection.Open()
@@ -267,7 +267,7 @@ Err_Handler:
             myOleDbConnection = New OleDbConnection(ConnectionString)
             myOleDbCommand = New OleDbCommand("sp_fkeys", myOleDbConnection)
             myOleDbCommand.CommandType = CommandType.StoredProcedure
-            myOleDbCommand.Parameters.Add("@pktable_name", "" & cmbMaster.Items.Item(z) & "")
+            myOleDbCommand.Parameters.Add("@pktable_name", cmbMaster.Items.Item(z))
             Try
 
                 myOleDbConnection.Open()
@@ -588,13 +588,13 @@ Err_Handler:
         ' CBTB11, CBTB12 and CBTB31.
         mCBTB11 = IIf(Not CBool(GetSetting("ObdaTor", "Settings", "CBTB11", "")), "", "[dbo].")
         mCBTB12 = IIf(Not CBool(GetSetting("ObdaTor", "Settings", "CBTB12", "")), "", "[dbo].")
-        mAll = IIf(GetSetting("ObdaTor", "Settings", "Prefix", "") = "", "", GetSetting("ObdaTor", "Settings", "Prefix", ""))
-        mSelect = IIf(GetSetting("ObdaTor", "Settings", "Select", "") = "", "", GetSetting("ObdaTor", "Settings", "Select", ""))
-        mInsert = IIf(GetSetting("ObdaTor", "Settings", "Insert", "") = "", "", GetSetting("ObdaTor", "Settings", "Insert", ""))
-        mUpdate = IIf(GetSetting("ObdaTor", "Settings", "Update", "") = "", "", GetSetting("ObdaTor", "Settings", "Update", ""))
-        mDelete = IIf(GetSetting("ObdaTor", "Settings", "Delete", "") = "", "", GetSetting("ObdaTor", "Settings", "Delete", ""))
-        mView = IIf(GetSetting("ObdaTor", "Settings", "View", "") = "", "", GetSetting("ObdaTor", "Settings", "View", ""))
-        mCBTB31 = IIf(Not CBool(GetSetting("ObdaTor", "Settings", "CBTB31", "")), False, True)
+        mAll = GetSetting("ObdaTor", "Settings", "Prefix", "")
+        mSelect = GetSetting("ObdaTor", "Settings", "Select", "")
+        mInsert = GetSetting("ObdaTor", "Settings", "Insert", "")
+        mUpdate = GetSetting("ObdaTor", "Settings", "Update", "")
+        mDelete = GetSetting("ObdaTor", "Settings", "Delete", "")
+        mView = GetSetting("ObdaTor", "Settings", "View", "")
+        mCBTB31 = CBool(GetSetting("ObdaTor", "Settings", "CBTB31", ""))
         ' An empty role name falls back to "Public".
         mUserRole = IIf(GetSetting("ObdaTor", "Settings", "UserRole", "") = "", "Public", GetSetting("ObdaTor", "Settings", "UserRole", ""))
     End Sub

@@ -107,7 +107,7 @@ Partial Public Class frmHome
                         Else
                             If FKCount > 0 Then
                                 strFieldsX = strFieldsX _
-                                  + Space(5) + mCBTB12 + "" + strTableB + "." & arrTable(9, z) & "," & vbCrLf
+                                  + Space(5) + mCBTB12 + strTableB + "." & arrTable(9, z) & "," & vbCrLf
                             Else
                                 strFieldsX = strFieldsX _
                                   + Space(5) & arrTable(9, z) & "," & vbCrLf
@@ -129,12 +129,12 @@ Partial Public Class frmHome
             strSearch = "SELECT" & vbCrLf _
                         + strFieldsX + vbCrLf _
                         + "FROM" + vbCrLf + Space(5) _
-                        + mCBTB12 + "" + strTableB
+                        + mCBTB12 + strTableB
 
             strSearch1 = "SELECT" & vbCrLf _
                          + strFieldsX1 + vbCrLf _
                          + "FROM" + vbCrLf + Space(5) _
-                         + mCBTB12 + "" + strTableB
+                         + mCBTB12 + strTableB
 
             ' x1 marks where the table name at the end of the FROM clause starts. The scan below
             ' looks only from there on, not at the "[table]." prefixes already in the column list.
@@ -183,13 +183,13 @@ Partial Public Class frmHome
                         If arrTable(11, z) <> "" And arrTable(11, z) <> arrTable(0, z) Then
                             If arrTable(7, z) = strTable Then
                                 strSearch = strSearch _
-                                  + Space(5) + mCBTB12 + "" + strTableB + "." & arrTable(9, z) _
+                                  + Space(5) + mCBTB12 + strTableB + "." & arrTable(9, z) _
                                   & " = [" & arrTable(7, z) & "1]" _
                                   & ".[" & arrTable(8, z) & "]" _
                                   & " AND" & vbCrLf
                             Else
                                 strSearch = strSearch _
-                                  + Space(5) + mCBTB12 + "" + strTableB + "." & arrTable(9, z) _
+                                  + Space(5) + mCBTB12 + strTableB + "." & arrTable(9, z) _
                                   & " = " & mCBTB12 & "[" & arrTable(7, z) & "]" _
                                   & ".[" & arrTable(8, z) & "]" _
                                   & " AND" & vbCrLf

@@ -18,7 +18,6 @@ Partial Public Class frmHome
         RTSQL.AppendText("GO" & vbCrLf)
         RTSQL.AppendText(vbCrLf)
 
-        str13 = ""
         str13 = "USE " & sisDatabase
 
         RTSQL.AppendText("IF EXISTS (SELECT name FROM " & mCBTB11 & "sysobjects WHERE name = '" & mAll & strTableU & mDelete & "'  and type = 'P') " & vbCrLf)
@@ -28,12 +27,10 @@ Partial Public Class frmHome
         RTSQL.AppendText("GO" & vbCrLf)
         RTSQL.AppendText(vbCrLf)
 
-        str14 = ""
         str14 = "IF EXISTS (SELECT name FROM " & mCBTB11 & "sysobjects WHERE name = '" & mAll & strTableU & mDelete & "'  and type = 'P') " & vbCrLf
         str14 = str14 & "DROP PROCEDURE " & mCBTB11 & "[" & mAll & strTableU & mDelete & "] "
 
         RTSQL.AppendText("CREATE PROCEDURE " & mCBTB11 & "[" & mAll & strTableU & mDelete & "] " & vbCrLf)
-        str15 = ""
         str15 = "CREATE PROCEDURE " & mCBTB11 & "[" & mAll & strTableU & mDelete & "] " & vbCrLf
         x = 0
 
@@ -113,8 +110,8 @@ nxt:            Next y
 
         RTSQL.AppendText("BEGIN" & vbCrLf)
         str15 = str15 & "BEGIN" & vbCrLf
-        RTSQL.AppendText("DELETE FROM " & mCBTB12 & "" & strTableB & vbCrLf)
-        str15 = str15 & "DELETE FROM " & mCBTB12 & "" & strTableB & vbCrLf
+        RTSQL.AppendText("DELETE FROM " & mCBTB12 & strTableB & vbCrLf)
+        str15 = str15 & "DELETE FROM " & mCBTB12 & strTableB & vbCrLf
 
         If limitPKey = 0 And AutoKey = 0 Then
             For z = 0 To limit - 1
@@ -171,8 +168,7 @@ nq1:            Next y
         If mCBTB31 = True Then
             RTSQL.AppendText("GRANT EXECUTE ON " & mCBTB11 & "[" & mAll & strTableU & mDelete & "] TO [" & mUserRole & "]" & vbCrLf)
             RTSQL.AppendText("GO" & vbCrLf)
-            str16 = ""
-            str16 = str16 & "GRANT EXECUTE ON " & mCBTB11 & "[" & mAll & strTableU & mDelete & "] TO [" & mUserRole & "]" & vbCrLf
+            str16 = "GRANT EXECUTE ON " & mCBTB11 & "[" & mAll & strTableU & mDelete & "] TO [" & mUserRole & "]" & vbCrLf
         End If
 
     End Sub

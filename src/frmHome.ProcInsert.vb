@@ -18,7 +18,6 @@ Partial Public Class frmHome
         RTSQL.AppendText("GO" + vbNewLine)
         RTSQL.AppendText(vbNewLine)
 
-        str5 = ""
         ' The USE and the drop are held as their own batches because CREATE PROCEDURE must be the
         ' first statement in its batch.
         str5 = "USE " & sisDatabase
@@ -30,13 +29,11 @@ Partial Public Class frmHome
         RTSQL.AppendText("GO" + vbNewLine)
         RTSQL.AppendText(vbNewLine)
 
-        str6 = ""
         str6 = "IF EXISTS (SELECT name FROM " + mCBTB11 & "sysobjects WHERE name = '" + mAll + strTableU & mInsert & "'  and type = 'P') "
         str6 = str6 & "DROP PROCEDURE " + mCBTB11 + "[" + mAll + strTableU & mInsert & "] "
 
         RTSQL.AppendText("CREATE PROCEDURE " + mCBTB11 + "[" + mAll + strTableU & mInsert & "] " + vbNewLine)
 
-        str7 = ""
         str7 = "CREATE PROCEDURE " + mCBTB11 + "[" + mAll + strTableU & mInsert & "] " + vbNewLine
 
         ' x counts every column marked "Yes", including ones skipped by the check below. It is
@@ -133,8 +130,7 @@ Partial Public Class frmHome
             RTSQL.AppendText("GRANT EXECUTE ON " & mCBTB11 & "[" & mAll & strTableU & mInsert & "] TO [" & mUserRole & "]" + vbNewLine)
             RTSQL.AppendText("GO" + vbNewLine)
 
-            str8 = ""
-            str8 = str8 & "GRANT EXECUTE ON " & mCBTB11 & "[" & mAll & strTableU & mInsert & "] TO [" & mUserRole & "]" + vbNewLine
+            str8 = "GRANT EXECUTE ON " & mCBTB11 & "[" & mAll & strTableU & mInsert & "] TO [" & mUserRole & "]" + vbNewLine
         End If
 
     End Sub

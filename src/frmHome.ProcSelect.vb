@@ -18,7 +18,6 @@ Partial Public Class frmHome
         RTSQL.AppendText("USE " & sisDatabase & vbCrLf)
         RTSQL.AppendText("GO" & vbCrLf)
         RTSQL.AppendText(vbCrLf)
-        str1 = ""
         str1 = "USE " & sisDatabase
 
         RTSQL.AppendText("IF EXISTS (SELECT name FROM " & mCBTB11 & "sysobjects WHERE name = " & "'" & mAll & strTableU & mSelect & "'" & "  and type = 'P') " & vbCrLf)
@@ -26,13 +25,11 @@ Partial Public Class frmHome
         RTSQL.AppendText("GO" & vbCrLf)
         RTSQL.AppendText(vbCrLf)
 
-        str2 = ""
         str2 = "IF EXISTS (SELECT name FROM " & mCBTB11 & "sysobjects WHERE name = " & "'" & mAll & strTableU & mSelect & "'" & "  and type = 'P') "
         str2 = str2 & "DROP PROCEDURE " & mCBTB11 & "[" & mAll & strTableU & mSelect & "] "
 
         RTSQL.AppendText("CREATE PROCEDURE " & mCBTB11 & "[" & mAll & strTableU & mSelect & "] " & vbCrLf)
 
-        str3 = ""
         str3 = "CREATE PROCEDURE " & mCBTB11 & "[" & mAll & strTableU & mSelect & "] " & vbCrLf
 
         x = 0
@@ -124,8 +121,8 @@ Partial Public Class frmHome
             For z = 0 To limit - 1
                 For y = 0 To x
                     If arrTable(4, z) = "Yes" Then
-                        RTSQL.AppendText("     " & arrTable(9, z) & " = @" & arrTable(10, z) & "" & vbCrLf)
-                        str3 = str3 & "     " & arrTable(9, z) & " = @" & arrTable(10, z) & "" & vbCrLf
+                        RTSQL.AppendText("     " & arrTable(9, z) & " = @" & arrTable(10, z) & vbCrLf)
+                        str3 = str3 & "     " & arrTable(9, z) & " = @" & arrTable(10, z) & vbCrLf
                         z = limit - 1
                     End If
                 Next
@@ -161,8 +158,8 @@ Partial Public Class frmHome
             For z = 0 To limit - 1
                 For y = 0 To x
                     If arrTable(4, z) = "Yes" And arrTable(5, z) = 1 Then
-                        RTSQL.AppendText("     " & arrTable(9, z) & " = @" & arrTable(10, z) & "" & vbCrLf)
-                        str3 = str3 & "     " & arrTable(9, z) & " = @" & arrTable(10, z) & "" & vbCrLf
+                        RTSQL.AppendText("     " & arrTable(9, z) & " = @" & arrTable(10, z) & vbCrLf)
+                        str3 = str3 & "     " & arrTable(9, z) & " = @" & arrTable(10, z) & vbCrLf
                         z = limit - 1
                     End If
                 Next
@@ -181,8 +178,7 @@ Partial Public Class frmHome
             RTSQL.AppendText("GRANT EXECUTE ON " & mCBTB11 & "[" & mAll & strTableU & mSelect & "] TO [" & mUserRole & "]" & vbCrLf)
             RTSQL.AppendText("GO" & vbCrLf)
 
-            str4 = ""
-            str4 = str4 & "GRANT EXECUTE ON " & mCBTB11 & "[" & mAll & strTableU & mSelect & "] TO [" & mUserRole & "]" & vbCrLf
+            str4 = "GRANT EXECUTE ON " & mCBTB11 & "[" & mAll & strTableU & mSelect & "] TO [" & mUserRole & "]" & vbCrLf
         End If
     End Sub
 End Class

@@ -17,7 +17,6 @@ Partial Public Class frmHome
         '----------------------------------------------------------
         '	Check for previously existing Stored Procedures
         '----------------------------------------------------------
-        str9 = ""
         str9 = "USE " & sisDatabase
         ' The procedure name mAll & strTableU & mUpdate must match in the check, DROP, CREATE and
         ' GRANT lines, or the drop misses the old procedure.
@@ -26,12 +25,10 @@ Partial Public Class frmHome
         RTSQL.AppendText("GO" & vbCrLf)
         RTSQL.AppendText(vbCrLf)
 
-        str10 = ""
         str10 = "IF EXISTS (SELECT name FROM " & mCBTB11 & "sysobjects WHERE name = '" & mAll & strTableU & mUpdate & "'  and type = 'P') " & vbCrLf
         str10 = str10 & "DROP PROCEDURE " & mCBTB11 & "[" & mAll & strTableU & mUpdate & "]"
 
         RTSQL.AppendText("CREATE PROCEDURE " & mCBTB11 & "[" & mAll & strTableU & mUpdate & "] " & vbCrLf)
-        str11 = ""
         str11 = "CREATE PROCEDURE " & mCBTB11 & "[" & mAll & strTableU & mUpdate & "] " & vbCrLf
         x = 0
         For z = 0 To limit - 1
@@ -82,12 +79,12 @@ Partial Public Class frmHome
         str11 = str11 & "AS" & vbCrLf
         RTSQL.AppendText("BEGIN" & vbCrLf)
         str11 = str11 & "BEGIN" & vbCrLf
-        RTSQL.AppendText("UPDATE " & mCBTB12 & "" & strTableB & vbCrLf)
-        str11 = str11 & "UPDATE " & mCBTB12 & "" & strTableB & vbCrLf
+        RTSQL.AppendText("UPDATE " & mCBTB12 & strTableB & vbCrLf)
+        str11 = str11 & "UPDATE " & mCBTB12 & strTableB & vbCrLf
         RTSQL.AppendText("SET" & vbCrLf)
         str11 = str11 & "SET" & vbCrLf
-        RTSQL.AppendText("" & strFields2 & vbCrLf)
-        str11 = str11 & "" & strFields2 & vbCrLf
+        RTSQL.AppendText(strFields2 & vbCrLf)
+        str11 = str11 & strFields2 & vbCrLf
         '----
         'There's no key field so the Pk/Auto type is used
         '----
@@ -176,8 +173,7 @@ Partial Public Class frmHome
             RTSQL.AppendText("GRANT EXECUTE ON " & mCBTB11 & "[" & mAll & strTableU & mUpdate & "] TO [" & mUserRole & "]" & vbCrLf)
             RTSQL.AppendText("GO" & vbCrLf)
             '-------------------
-            str12 = ""
-            str12 = str12 & "GRANT EXECUTE ON " & mCBTB11 & "[" & mAll & strTableU & mUpdate & "] TO [" & mUserRole & "]" & vbCrLf
+            str12 = "GRANT EXECUTE ON " & mCBTB11 & "[" & mAll & strTableU & mUpdate & "] TO [" & mUserRole & "]" & vbCrLf
         End If
 
 

@@ -15,18 +15,15 @@ Partial Public Class frmHome
         RTSQL.AppendText("USE " & sisDatabase & vbCrLf)
         RTSQL.AppendText("GO" & vbCrLf)
         RTSQL.AppendText(vbCrLf)
-        str17 = ""
         str17 = "USE " & sisDatabase
         RTSQL.AppendText("IF EXISTS (SELECT name FROM " & mCBTB11 & "sysobjects WHERE name = '" & mAll & strTableU & mView & "'  and type = 'P') " & vbCrLf)
         RTSQL.AppendText("DROP PROCEDURE " & mCBTB11 & "[" & mAll & strTableU & mView & "] " & vbCrLf)
         RTSQL.AppendText("GO" & vbCrLf)
         RTSQL.AppendText(vbCrLf)
-        str18 = ""
         str18 = "IF EXISTS (SELECT name FROM " & mCBTB11 & "sysobjects WHERE name = '" & mAll & strTableU & mView & "'  and type = 'P') "
         str18 = str18 & "DROP PROCEDURE " & mCBTB11 & "[" & mAll & strTableU & mView & "] "
 
         RTSQL.AppendText("CREATE PROCEDURE " & mCBTB11 & "[" & mAll & strTableU & mView & "] " & vbCrLf)
-        str19 = ""
         str19 = "CREATE PROCEDURE " & mCBTB11 & "[" & mAll & strTableU & mView & "] " & vbCrLf
         '++++++++++++++++++++++++++++++++++++++++
         '+++++++++++++++ Parameters +++++++++++++
@@ -223,8 +220,7 @@ Partial Public Class frmHome
         If mCBTB31 = True Then
             RTSQL.AppendText("GRANT EXECUTE ON " & mCBTB11 & "[" & mAll & strTableU & mView & "] TO [" & mUserRole & "]" & vbCrLf)
             RTSQL.AppendText("GO" & vbCrLf)
-            str20 = ""
-            str20 = str20 & "GRANT EXECUTE ON " & mCBTB11 & "[" & mAll & strTableU & mView & "] TO [" & mUserRole & "]" & vbCrLf
+            str20 = "GRANT EXECUTE ON " & mCBTB11 & "[" & mAll & strTableU & mView & "] TO [" & mUserRole & "]" & vbCrLf
         End If
     End Sub
 

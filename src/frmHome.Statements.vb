@@ -22,7 +22,7 @@ Partial Public Class frmHome
         ' of one of the two strings.
         RTSQL.AppendText("INSERT INTO " & mCBTB12 & strTableB & vbCrLf)
         RTSQL.AppendText("(" & vbCrLf)
-        RTSQL.AppendText("" & strFields & vbCrLf)
+        RTSQL.AppendText(strFields & vbCrLf)
         RTSQL.AppendText(")" & vbCrLf)
         RTSQL.AppendText("VALUES" & vbCrLf)
         RTSQL.AppendText("(" & vbCrLf)
@@ -143,7 +143,7 @@ Partial Public Class frmHome
             ' space, which Trim drops. With no matched key column, strTemp is empty and Mid gets a
             ' negative length, which raises an error.
             strTemp = Mid(strTemp, 1, Len(strTemp) - 5)
-            RTSQL.AppendText("WHERE" & vbCrLf & "     " & Trim(strTemp) & "")
+            RTSQL.AppendText("WHERE" & vbCrLf & "     " & Trim(strTemp))
         End If
         ' This branch runs only when there are no key columns, so the key branch above wins when
         ' both apply.

@@ -321,7 +321,7 @@ Partial Public Class frmHome
         ' sp_pkeys returns one row per primary key column.
         myOleDbCommand = New System.Data.OleDb.OleDbCommand("sp_pkeys", myOleDbConnection)
         myOleDbCommand.CommandType = System.Data.CommandType.StoredProcedure
-        myOleDbCommand.Parameters.Add("@table_name", "" & strTable & "")
+        myOleDbCommand.Parameters.Add("@table_name", strTable)
 
         Try
             myOleDbConnection.Open()
