@@ -57,8 +57,6 @@ Partial Public Class frmDisplayColumnMD
 			' filled.
 			System.Console.Write(ex.ToString())
 		Finally
-			' The reader is still Nothing if Open or ExecuteReader threw, so only close it when it
-			' was created.
 			If Not dataReader Is Nothing Then
 				dataReader.Close()
 			End If

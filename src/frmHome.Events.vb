@@ -18,7 +18,6 @@ Partial Public Class frmHome
 
     Private Sub cmbServer_TextChanged(ByVal sender As Object, _
    ByVal e As EventArgs) Handles cmbServer.TextChanged
-        ' sender.text is late-bound and reads the current text of the combo box.
         sisDataSource = sender.text
     End Sub
 
@@ -71,7 +70,6 @@ Partial Public Class frmHome
 
         Finally
 
-            ' The reader is closed before the connection.
             If Not (myDataReader Is Nothing) Then
                 myDataReader.Close()
             End If
@@ -197,8 +195,6 @@ Err_Handler:
         ' The saved authentication and output choices are restored only when a real server name
         ' was stored, not the placeholder.
         If (cmbServer.Text <> String.Empty) And (Trim(cmbServer.Text) <> "") And (cmbServer.Text <> "[Server Name]") Then
-            ' The stored strings "True" and "False" are converted to Boolean when they are
-            ' assigned to Checked.
             rbSQLServer.Checked = GetSetting("ObdaTor", "Settings", "SQLAuth", "False")
             rbWindows.Checked = GetSetting("ObdaTor", "Settings", "WinAuth", "False")
             rbStatement.Checked = GetSetting("ObdaTor", "Settings", "Statement", "False")

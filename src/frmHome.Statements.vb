@@ -32,7 +32,6 @@ Partial Public Class frmHome
         ' trailing comma.
         x = 0
         For z = 0 To limit - 1
-            ' This inner loop runs exactly once, so its body acts as a plain block.
             For y = 0 To 0
                 If arrTable(4, z) = "Yes" Then
                     x += 1

@@ -3,9 +3,9 @@ Partial Public Class frmHome
 
 #Region "Connection String Stuff..."
     ''' <summary>
-    ''' Builds three master-database connection strings but only uses the integrated-security one.
-    ''' HoldString records that choice so SetUserDBConnection can rebuild the same kind of string
-    ''' for the chosen database.
+    ''' Builds three master-database connection strings and starts with the integrated-security
+    ''' one; getSQLDatabases falls back to the others. HoldString records the one in use so
+    ''' SetUserDBConnection can rebuild the same kind of string for the chosen database.
     ''' </summary>
     Private Sub SetMasterDBConnection()
         'Setup the Connection String to retrieve Database information...

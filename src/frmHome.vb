@@ -4,32 +4,18 @@ Partial Public Class frmHome
 
 #Region " Windows Form Designer generated code "
 
-    ''' <summary>
-    ''' The WithEvents fields are Nothing until InitializeComponent runs, so no control may be
-    ''' touched before this line.
-    ''' </summary>
     Public Sub New()
         MyBase.New()
         InitializeComponent()
     End Sub
 
-    ''' <summary>
-    ''' Components are disposed only when disposing is True, because on the finalizer path managed
-    ''' objects may already be gone. The base call runs either way.
-    ''' </summary>
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' The container stays Nothing if no designer component needed it, so it must be checked
-        ' first.
         If disposing AndAlso components IsNot Nothing Then
             components.Dispose()
         End If
         MyBase.Dispose(disposing)
     End Sub
 
-    ''' <summary>
-    ''' Because these are WithEvents, assigning a new control to a field moves its Handles-clause
-    ''' handlers from the old control to the new one.
-    ''' </summary>
     Friend WithEvents btnGenerate As System.Windows.Forms.Button
     Friend WithEvents grpDatabase As System.Windows.Forms.GroupBox
     Friend WithEvents btnDatabase As System.Windows.Forms.Button
@@ -153,21 +139,11 @@ Partial Public Class frmHome
     Dim MSDE_CONNECTION_STRING As String
     Dim ConnectionString As String
     Dim HoldString As String
-    ''' <summary>
-    ''' This is the only field given an explicit starting value; the others start at their type
-    ''' defaults.
-    ''' </summary>
     Dim HasConnected As Boolean = False
     Dim MyImage As Bitmap
 
-    ''' <summary>
-    ''' Windows Forms needs a single-threaded apartment on the UI thread for COM-based features such
-    ''' as the clipboard and common dialogs.
-    ''' </summary>
     <STAThread()> _
     Public Shared Sub Main()
-        ' Run shows the form and blocks until it closes; closing this form ends the message loop
-        ' and so the program.
         System.Windows.Forms.Application.Run(New frmHome())
     End Sub
 

@@ -1,9 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-''' <summary>
-''' Module members exist once for the whole app and are shared by all forms.
-''' </summary>
 Module modVariables
 	'********************************************************************
 	'   PROGRAM NAME:   modVariables
@@ -17,13 +14,7 @@ Module modVariables
 	Public sisUserID As String
 	Public sisPassword As String
     Public sisName As String = "EazySQL"
-	''' <summary>
-	''' Bounds are inclusive upper indices: 16 by 501 slots (0 to 15, 0 to 500).
-	''' </summary>
 	Public arrTable(15, 500) As Object
-	''' <summary>
-	''' Likewise 6 by 101 slots.
-	''' </summary>
 	Public arrTablePKey(5, 100) As Object
 	Public strRowVersion As String
     ''' <summary>
@@ -41,9 +32,6 @@ Module modVariables
 	Public strFields2 As String
 	Public strChkFields As String
 	Public strChkFields1 As String
-    ''' <summary>
-    ''' Unsized, so Nothing until ReDim gives it elements.
-    ''' </summary>
     Public seekField() As String
 	Public strTable As String
 	Public strTableB As String
